@@ -333,6 +333,8 @@ Module StartupModule
                 edexst.Show()
             End If
 
+            PrepareUpdateCheck()
+
         End If
 
     End Sub

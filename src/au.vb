@@ -1,0 +1,37 @@
+Namespace c
+
+    ''' <summary>The server's answers to an activation.</summary>
+    Friend Enum LicenceAnswer
+        Valid
+        NotValid
+        Locked
+        ReactivationLimitReached
+        ConnectionFailed
+        FatalError
+    End Enum
+
+    ''' <summary>The program's naming and licence logic.</summary>
+    Friend Class au
+
+        ''' <summary>The appendix of converted files.</summary>
+        Friend Shared ReadOnly Property jz As String
+            Get
+                Return My.Settings.AppendixConverted
+            End Get
+        End Property
+
+        ''' <summary>The appendix of merged files.</summary>
+        Friend Shared ReadOnly Property kb As String
+            Get
+                Return My.Settings.AppendixMerged
+            End Get
+        End Property
+
+        ''' <summary>True only when a licence is installed and the licence server accepts it.</summary>
+        Friend Shared Function jt() As Boolean
+            Return My.Settings.LicenceKey <> "" AndAlso LicenceServer.Accepts(My.Settings.LicenceKey)
+        End Function
+
+    End Class
+
+End Namespace
