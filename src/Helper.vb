@@ -6,7 +6,7 @@ Namespace Global.TIFFComposer
         ''' Shows a message and returns the user's answer. Every window asks through here, so that a
         ''' test can answer in the user's place.
         ''' </summary>
-        Friend Message As Func(Of String, MessageBoxButtons, DialogResult) = Function(text, buttons) MessageBox.Show(text, Application.ProductName, buttons)
+        Friend Message As Func(Of String, MessageBoxButtons, DialogResult) = Function(text, buttons) MessageBox.Show(text, d.My.Application.Info.ProductName, buttons)
 
         ''' <summary>
         ''' Splits text at separator into list(1) to list(n) and returns n. Empty parts stay.

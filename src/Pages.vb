@@ -47,6 +47,13 @@ Friend Module Pages
         End Try
     End Function
 
+    ''' <summary>The number of pages of a file, read as ReadPages reads it.</summary>
+    Friend Function PageCount(file As String) As Integer
+        Dim found As List(Of Page) = ReadPages(file)
+        found.ForEach(Sub(p) p.Image.Dispose())
+        Return found.Count
+    End Function
+
     ''' <summary>The bits per sample of each page of a TIFF file.</summary>
     Private Function BitDepths(file As String) As List(Of Integer)
         Dim result As New List(Of Integer)

@@ -14,6 +14,14 @@ Namespace My
             End Get
         End Property
 
+        ''' <summary>Saves every setting. Mono writes a setting that was never read as empty, so each is read first.</summary>
+        Public Overrides Sub Save()
+            For Each setting As SettingsProperty In Properties
+                Me(setting.Name) = Me(setting.Name)
+            Next
+            MyBase.Save()
+        End Sub
+
         <UserScopedSetting(), DefaultSettingValue("0")>
         Public Property Language As Integer
             Get
