@@ -59,6 +59,20 @@ Friend Module Support
         Assert.True(window.IsDisposed, "the window did not close")
     End Sub
 
+    ''' <summary>Shows the window and clicks its button with the caption, as the user would.</summary>
+    Friend Sub Click(window As Form, caption As String)
+        window.Show()
+        Dim found As Control = Nothing
+        Dim search As Action(Of Control) = Sub(parent)
+                                               For Each child As Control In parent.Controls
+                                                   If TypeOf child Is Button AndAlso child.Text = caption Then found = child
+                                                   search(child)
+                                               Next
+                                           End Sub
+        search(window)
+        CType(found, Button).PerformClick()
+    End Sub
+
     ''' <summary>Width, height, bits per sample and compression of each page of a TIFF.</summary>
     Friend Function TiffPages(file As String) As List(Of (Width As Integer, Height As Integer, Bits As Integer, Compression As Compression))
         Dim result As New List(Of (Integer, Integer, Integer, Compression))
