@@ -119,9 +119,7 @@ Friend Class ProcessWindow
         Try
             Return ReadPages(file)
         Catch ex As Exception
-            SyncLock messages
-                messages.Add(ex.Message)
-            End SyncLock
+            messages.Add(ex.Message)
             Return New List(Of Page)
         End Try
     End Function
