@@ -14,6 +14,16 @@ Friend Class Page
         Me.Bitonal = bitonal
     End Sub
 
+    ''' <summary>A copy of the picture turned clockwise by the given number of quarter turns.</summary>
+    Friend Function Turned(turns As Integer) As Bitmap
+        Dim result As New Bitmap(Image)
+        result.SetResolution(Image.HorizontalResolution, Image.VerticalResolution)
+        For t As Integer = 1 To turns Mod 4
+            result.RotateFlip(RotateFlipType.Rotate90FlipNone)
+        Next
+        Return result
+    End Function
+
 End Class
 
 ''' <summary>Reading the pages of a file and writing them; every window that reads or writes pages comes here.</summary>

@@ -82,12 +82,7 @@ Friend Class ProcessWindow
                     Dim arranged As New List(Of Page)
                     For i As Integer = 0 To pages.Length - 1
                         Dim page As Page = found(pages(i) - 1)
-                        Dim turned As New Bitmap(page.Image)
-                        turned.SetResolution(page.Image.HorizontalResolution, page.Image.VerticalResolution)
-                        For t As Integer = 1 To If(turns Is Nothing, 0, turns(i) Mod 4)
-                            turned.RotateFlip(RotateFlipType.Rotate90FlipNone)
-                        Next
-                        arranged.Add(New Page(turned, page.Bitonal))
+                        arranged.Add(New Page(page.Turned(If(turns Is Nothing, 0, turns(i))), page.Bitonal))
                     Next
                     Dim arrangedFile As String = If(target = "", Path.Combine(Folder(files(0)), BaseName(files(0)) & My.Settings.AppendixRearranged & ext), WithExtension(target))
                     WriteTiff(arranged, arrangedFile, False, Sub(n, count) Report(My.Resources.ProgressBar.RearrangePageXofY, n, count))

@@ -16,11 +16,7 @@ Friend Class ReArrangerWindow
 
         ''' <summary>The picture as it will be written, turned.</summary>
         Friend Function Turned() As Bitmap
-            Dim result As New Bitmap(Page.Image)
-            For t As Integer = 1 To Turns Mod 4
-                result.RotateFlip(RotateFlipType.Rotate90FlipNone)
-            Next
-            Return result
+            Return Page.Turned(Turns)
         End Function
     End Class
 
