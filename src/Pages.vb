@@ -44,8 +44,8 @@ Friend Module Pages
                 For n As Integer = 0 To img.GetFrameCount(dimension) - 1
                     img.SelectActiveFrame(dimension, n)
                     Dim copy As New Bitmap(img.Width, img.Height, PixelFormat.Format32bppArgb)
-                    copy.SetResolution(img.HorizontalResolution, img.VerticalResolution)
                     Using g As Graphics = Graphics.FromImage(copy)
+                        copy.SetResolution(If(img.HorizontalResolution > 0, img.HorizontalResolution, g.DpiX), If(img.VerticalResolution > 0, img.VerticalResolution, g.DpiY))
                         g.DrawImage(img, 0, 0, img.Width, img.Height)
                     End Using
                     result.Add(New Page(copy, depths IsNot Nothing AndAlso depths(n) = 1))

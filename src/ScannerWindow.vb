@@ -1,4 +1,3 @@
-Imports System.Drawing.Imaging
 Imports System.IO
 Imports TIFFComposer.Helper
 
@@ -51,8 +50,8 @@ Friend Class ScannerWindow
             Dim chosen As Tuple(Of Single, Single, Twain.ColourMode) = Presets(Preset.SelectedIndex)
             Try
                 Using page As Bitmap = Twain.DataSourceManager.Acquire(CStr(Sources.SelectedItem), chosen.Item1, chosen.Item2, chosen.Item3)
-                    Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".png")
-                    page.Save(file, ImageFormat.Png)
+                    Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".tif")
+                    WriteTiff({New Page(page, chosen.Item3 = Twain.ColourMode.BlackAndWhite)}, file)
                     composer.AddScanned(file)
                 End Using
             Catch ex As Exception

@@ -76,6 +76,23 @@ Public Class WindowTests
     End Sub
 
     <Fact>
+    Public Sub PagesWithoutAResolutionAreMergedAtTheDefaultOne()
+        Dim folder As String = NewFolder()
+        Dim jpeg As String = Path.Combine(folder, "a.jpg"), tiff As String = Path.Combine(folder, "b.tif"), target As String = Path.Combine(folder, "all.tif")
+        Using bmp As New Bitmap(40, 30)
+            bmp.Save(jpeg, Imaging.ImageFormat.Jpeg)
+            bmp.Save(tiff, Imaging.ImageFormat.Tiff)
+        End Using
+        Dim merger As New MergerDialog(Processes.Merge, {jpeg, tiff})
+        merger.Target.Text = target
+        Click(merger, Resources.MergerWindow.MergeButton)
+        Assert.Equal({(40, 30, 8, Compression.LZW), (40, 30, 8, Compression.LZW)}, TiffPages(target))
+        Using merged As Image = Image.FromFile(target)
+            Assert.Equal(96.0F, merged.HorizontalResolution)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TheConverterHandsOnTheChosenFormat()
         Dim folder As String = NewFolder()
         Dim converter As New ConverterWindow
@@ -176,7 +193,10 @@ Public Class WindowTests
         composer.SourcePages.SetSelected(0, True)
         composer.AddSelectedPages()
         Assert.True(composer.SaveAll())
-        Assert.Equal({(1275, 1650)}, TiffPages(Path.Combine(folder, "scan.tif")).Select(Function(p) (p.Width, p.Height)))
+        Assert.Equal({(1275, 1650, 1, Compression.CCITTFAX4)}, TiffPages(Path.Combine(folder, "scan.tif")))
+        Using saved As Image = Image.FromFile(Path.Combine(folder, "scan.tif"))
+            Assert.Equal(150.0F, saved.HorizontalResolution)
+        End Using
         Assert.False(File.Exists(scanned))
         Assert.Equal({Resources.Scanner.ScanAnotherPage}, Said)
     End Sub
