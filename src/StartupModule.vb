@@ -77,10 +77,10 @@ Module StartupModule
                     Dim edexst As New ComposerWindow(edexstFile)
                     edexst.Show()
                 ElseIf edexstRouteParam = h.ce.eA4Xld6gd(14584) Then 'SPLIT
-                    ' When e(2) matches this keyword, e(3) is the output and files start at e(4),
-                    ' so this form reads at least e(3). With nothing after e(3), Dim 0 To -1 gives
-                    ' an empty file list.
-                    If UCase(e(2)) = h.ce.eA4Xld6gd(14600) Then
+                    ' When e(2) matches this keyword and e(3) is given, e(3) is the output and files
+                    ' start at e(4). With nothing after e(3), Dim 0 To -1 gives an empty file list.
+                    ' Without e(3), the arguments go to the dialog.
+                    If UCase(e(2)) = h.ce.eA4Xld6gd(14600) AndAlso e.Count > 3 Then
                         Dim edexstFile0(0 To e.Count - 5) As String
                         Dim edexstCounter0 As Integer
                         For edexstCounter0 = 0 To e.Count - 5
@@ -94,7 +94,7 @@ Module StartupModule
                         edexst.Show()
                     End If
                 ElseIf edexstRouteParam = h.ce.eA4Xld6gd(14638) Then 'MERGE
-                    If UCase(e(2)) = h.ce.eA4Xld6gd(14654) Then
+                    If UCase(e(2)) = h.ce.eA4Xld6gd(14654) AndAlso e.Count > 3 Then
                         Dim edexstFile1(0 To e.Count - 5) As String
                         Dim edexstCounter1 As Integer
                         For edexstCounter1 = 0 To e.Count - 5
@@ -108,8 +108,9 @@ Module StartupModule
                     End If
                 ElseIf edexstRouteParam = h.ce.eA4Xld6gd(14686) Then 'EXTRACT
                     ' This form reads e(3) as the output, e(4) as the last ProcessWindow argument,
-                    ' e(5) as the page list, and files from e(6) on.
-                    If UCase(e(2)) = h.ce.eA4Xld6gd(14706) Then
+                    ' e(5) as the page list, and files from e(6) on. Without e(5), the arguments go
+                    ' to the dialog.
+                    If UCase(e(2)) = h.ce.eA4Xld6gd(14706) AndAlso e.Count > 5 Then
                         Dim edexstFile2(0 To e.Count - 7) As String
                         Dim edexstCounter2 As Integer
                         For edexstCounter2 = 0 To e.Count - 7
@@ -148,11 +149,20 @@ Module StartupModule
                                         edexstPages(edexstPagesCount - 1) = edexstCounterB
                                     Next
                                 Catch ex As Exception
+                                    ' A limit that is not a number, or a missing one, is told, and
+                                    ' nothing is extracted.
+                                    Message(ex.Message, MessageBoxButtons.OK)
+                                    End
                                 End Try
                             ElseIf edexstRange(edexstCounter3) <> "" Then
                                 edexstPagesCount += 1
                                 ReDim Preserve edexstPages(0 To edexstPagesCount - 1)
-                                edexstPages(edexstPagesCount - 1) = edexstRange(edexstCounter3)
+                                Try
+                                    edexstPages(edexstPagesCount - 1) = edexstRange(edexstCounter3)
+                                Catch ex As Exception
+                                    Message(ex.Message, MessageBoxButtons.OK)
+                                    End
+                                End Try
                             End If
                         Next
                         Dim edexst As New ProcessWindow(Processes.Extract, edexstFile2, e(3), False, edexstPages, e(4))
