@@ -279,9 +279,9 @@ Module StartupModule
                         For edexstFCounter = 0 To edexstFilesCount
                             edexstFList(edexstFCounter) = edexstFiles(edexstFCounter).FullName
                         Next
-                        ' The output name is the folder path with c.au.jz appended directly; no
-                        ' separator is added here.
-                        Dim edexst As New ProcessWindow(Processes.ConvertToTIFF, edexstFList, edexstFile(0) & c.au.jz, True)
+                        ' The output name is the folder path with the converted appendix appended
+                        ' directly; no separator is added here.
+                        Dim edexst As New ProcessWindow(Processes.ConvertToTIFF, edexstFList, edexstFile(0) & My.Settings.AppendixConverted, True)
                         edexst.Show()
                     Else
                         End
@@ -328,8 +328,8 @@ Module StartupModule
                             edexstFList(edexstFCounter) = edexstFiles(edexstFCounter).FullName
                         Next
                         ' Same layout as the TIFF conversion above; only the process and the
-                        ' appended c.au.kb differ.
-                        Dim edexst As New ProcessWindow(Processes.MergeToTIFF, edexstFList, edexstFile(0) & c.au.kb, True)
+                        ' appended merged appendix differ.
+                        Dim edexst As New ProcessWindow(Processes.MergeToTIFF, edexstFList, edexstFile(0) & My.Settings.AppendixMerged, True)
                         edexst.Show()
                     Else
                         End

@@ -10,22 +10,8 @@ Namespace c
         FatalError
     End Enum
 
-    ''' <summary>The program's naming and licence logic.</summary>
+    ''' <summary>The program's licence logic.</summary>
     Friend Class au
-
-        ''' <summary>The appendix of converted files.</summary>
-        Friend Shared ReadOnly Property jz As String
-            Get
-                Return My.Settings.AppendixConverted
-            End Get
-        End Property
-
-        ''' <summary>The appendix of merged files.</summary>
-        Friend Shared ReadOnly Property kb As String
-            Get
-                Return My.Settings.AppendixMerged
-            End Get
-        End Property
 
         ''' <summary>The ID of this machine that an activation is bound to.</summary>
         Friend Shared Function ActivationId() As String
