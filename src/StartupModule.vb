@@ -23,8 +23,8 @@ Module StartupModule
 
             'STARTUP -------
             If Not c.au.jt() Then
-                Dim edexstInput As New LicInfoWindow
-                edexstInput.Show()
+                Dim licInfo As New LicInfoWindow
+                licInfo.Show()
             End If
 
             ' Element 0 is the executable path, so a Count of 2 means the user passed exactly one
@@ -33,26 +33,26 @@ Module StartupModule
             If e.Count = 2 Then
                 ' Only the argument is upper-cased; each value it is compared with is used exactly
                 ' as returned.
-                Dim edexstParam1 As String = UCase(e(1))
-                If edexstParam1 = h.ce.eA4Xld6gd(13696) Then
-                    Dim edexst As New SplitterWindow
-                    edexst.Show()
-                ElseIf edexstParam1 = h.ce.eA4Xld6gd(13712) Then
-                    Dim edexst As New MergerWindow
-                    edexst.Show()
-                ElseIf edexstParam1 = h.ce.eA4Xld6gd(13728) Then
-                    Dim edexst As New ExtractorWindow
-                    edexst.Show()
-                ElseIf edexstParam1 = h.ce.eA4Xld6gd(13748) Then
-                    Dim edexst As New ReArrangerWindow
-                    edexst.Show()
-                ElseIf edexstParam1 = h.ce.eA4Xld6gd(13768) Then
-                    Dim edexst As New ConverterWindow
-                    edexst.Show()
-                ElseIf edexstParam1 = h.ce.eA4Xld6gd(13804) Then
-                    Dim edexst As New ConverterWindow
-                    edexst.Show()
-                ElseIf edexstParam1 = h.ce.eA4Xld6gd(13840) Then
+                Dim keyword As String = UCase(e(1))
+                If keyword = h.ce.eA4Xld6gd(13696) Then
+                    Dim window As New SplitterWindow
+                    window.Show()
+                ElseIf keyword = h.ce.eA4Xld6gd(13712) Then
+                    Dim window As New MergerWindow
+                    window.Show()
+                ElseIf keyword = h.ce.eA4Xld6gd(13728) Then
+                    Dim window As New ExtractorWindow
+                    window.Show()
+                ElseIf keyword = h.ce.eA4Xld6gd(13748) Then
+                    Dim window As New ReArrangerWindow
+                    window.Show()
+                ElseIf keyword = h.ce.eA4Xld6gd(13768) Then
+                    Dim window As New ConverterWindow
+                    window.Show()
+                ElseIf keyword = h.ce.eA4Xld6gd(13804) Then
+                    Dim window As New ConverterWindow
+                    window.Show()
+                ElseIf keyword = h.ce.eA4Xld6gd(13840) Then
                     ' End terminates the process right after the message, so no other window
                     ' opens.
                     MessageBox.Show(h.ce.eA4Xld6gd(13854))
@@ -60,93 +60,90 @@ Module StartupModule
                 Else
                     ' Any single argument that matches none of the values falls back to the main
                     ' window.
-                    Dim edexst As New MainWindow
-                    edexst.Show()
+                    Dim window As New MainWindow
+                    window.Show()
                 End If
             ElseIf e.Count > 2 Then
                 ' e(1) selects the route, and every later argument becomes a file entry, with the
                 ' same replacement applied to each. Example: five arguments after the executable
                 ' give Count 6 and four entries, from e(2) through e(5).
-                Dim edexstFile(0 To e.Count - 3) As String
-                Dim edexstCounter As Integer
-                For edexstCounter = 0 To e.Count - 3
-                    edexstFile(edexstCounter) = Replace(e(edexstCounter + 2), h.ce.eA4Xld6gd(14550), h.ce.eA4Xld6gd(14558))
+                Dim files(0 To e.Count - 3) As String
+                Dim counter As Integer
+                For counter = 0 To e.Count - 3
+                    files(counter) = Replace(e(counter + 2), h.ce.eA4Xld6gd(14550), h.ce.eA4Xld6gd(14558))
                 Next
-                Dim edexstRouteParam As String = UCase(e(1))
-                If edexstRouteParam = h.ce.eA4Xld6gd(14564) Then
-                    Dim edexst As New ComposerWindow(edexstFile)
-                    edexst.Show()
-                ElseIf edexstRouteParam = h.ce.eA4Xld6gd(14584) Then 'SPLIT
+                Dim route As String = UCase(e(1))
+                If route = h.ce.eA4Xld6gd(14564) Then
+                    Dim window As New ComposerWindow(files)
+                    window.Show()
+                ElseIf route = h.ce.eA4Xld6gd(14584) Then 'SPLIT
                     ' When e(2) matches this keyword and e(3) is given, e(3) is the output and files
                     ' start at e(4). With nothing after e(3), Dim 0 To -1 gives an empty file list.
                     ' Without e(3), the arguments go to the dialog.
                     If UCase(e(2)) = h.ce.eA4Xld6gd(14600) AndAlso e.Count > 3 Then
-                        Dim edexstFile0(0 To e.Count - 5) As String
-                        Dim edexstCounter0 As Integer
-                        For edexstCounter0 = 0 To e.Count - 5
-                            edexstFile0(edexstCounter0) = Replace(e(edexstCounter0 + 4), h.ce.eA4Xld6gd(14618), h.ce.eA4Xld6gd(14626))
+                        Dim splitFiles(0 To e.Count - 5) As String
+                        Dim splitCounter As Integer
+                        For splitCounter = 0 To e.Count - 5
+                            splitFiles(splitCounter) = Replace(e(splitCounter + 4), h.ce.eA4Xld6gd(14618), h.ce.eA4Xld6gd(14626))
                         Next
                         ' The output passed for splitting is e(3) with a fixed suffix appended.
-                        Dim edexst As New ProcessWindow(Processes.Split, edexstFile0, e(3) & h.ce.eA4Xld6gd(14632), False)
-                        edexst.Show()
+                        Dim window As New ProcessWindow(Processes.Split, splitFiles, e(3) & h.ce.eA4Xld6gd(14632), False)
+                        window.Show()
                     Else
-                        Dim edexst As New SplitterDialog(Processes.Split, edexstFile)
-                        edexst.Show()
+                        Dim window As New SplitterDialog(Processes.Split, files)
+                        window.Show()
                     End If
-                ElseIf edexstRouteParam = h.ce.eA4Xld6gd(14638) Then 'MERGE
+                ElseIf route = h.ce.eA4Xld6gd(14638) Then 'MERGE
                     If UCase(e(2)) = h.ce.eA4Xld6gd(14654) AndAlso e.Count > 3 Then
-                        Dim edexstFile1(0 To e.Count - 5) As String
-                        Dim edexstCounter1 As Integer
-                        For edexstCounter1 = 0 To e.Count - 5
-                            edexstFile1(edexstCounter1) = Replace(e(edexstCounter1 + 4), h.ce.eA4Xld6gd(14672), h.ce.eA4Xld6gd(14680))
+                        Dim mergeFiles(0 To e.Count - 5) As String
+                        Dim mergeCounter As Integer
+                        For mergeCounter = 0 To e.Count - 5
+                            mergeFiles(mergeCounter) = Replace(e(mergeCounter + 4), h.ce.eA4Xld6gd(14672), h.ce.eA4Xld6gd(14680))
                         Next
-                        Dim edexst As New ProcessWindow(Processes.Merge, edexstFile1, e(3), False)
-                        edexst.Show()
+                        Dim window As New ProcessWindow(Processes.Merge, mergeFiles, e(3), False)
+                        window.Show()
                     Else
-                        Dim edexst As New MergerDialog(Processes.Merge, edexstFile)
-                        edexst.Show()
+                        Dim window As New MergerDialog(Processes.Merge, files)
+                        window.Show()
                     End If
-                ElseIf edexstRouteParam = h.ce.eA4Xld6gd(14686) Then 'EXTRACT
+                ElseIf route = h.ce.eA4Xld6gd(14686) Then 'EXTRACT
                     ' This form reads e(3) as the output, e(4) as the last ProcessWindow argument,
                     ' e(5) as the page list, and files from e(6) on. Without e(5), the arguments go
                     ' to the dialog.
                     If UCase(e(2)) = h.ce.eA4Xld6gd(14706) AndAlso e.Count > 5 Then
-                        Dim edexstFile2(0 To e.Count - 7) As String
-                        Dim edexstCounter2 As Integer
-                        For edexstCounter2 = 0 To e.Count - 7
-                            edexstFile2(edexstCounter2) = Replace(e(edexstCounter2 + 6), h.ce.eA4Xld6gd(14724), h.ce.eA4Xld6gd(14732))
+                        Dim extractFiles(0 To e.Count - 7) As String
+                        Dim extractCounter As Integer
+                        For extractCounter = 0 To e.Count - 7
+                            extractFiles(extractCounter) = Replace(e(extractCounter + 6), h.ce.eA4Xld6gd(14724), h.ce.eA4Xld6gd(14732))
                         Next
                         ' The array starts with one element holding 0. The first page added
                         ' overwrites it, but if no page is added, the window receives the single
                         ' page 0.
-                        Dim edexstPages(0 To 0) As Integer
-                        Dim edexstRange(0 To 0) As String
-                        Dim edexstRangeCount As Integer
-                        Dim edexstRangeTemp As String
-                        edexstRangeTemp = e(5)
-                        edexstRangeCount = ParseString(edexstRange, edexstRangeTemp, h.ce.eA4Xld6gd(14738))
-                        Dim edexstCounter3 As Integer
-                        Dim edexstDisplayList As String = ""
-                        Dim edexstCounterB As Integer
-                        Dim edexstPagesCount As Integer
+                        Dim pages(0 To 0) As Integer
+                        Dim ranges(0 To 0) As String
+                        Dim rangeCount As Integer
+                        rangeCount = ParseString(ranges, e(5), h.ce.eA4Xld6gd(14738))
+                        Dim rangeCounter As Integer
+                        Dim displayList As String = ""
+                        Dim page As Integer
+                        Dim pageCount As Integer
                         ' The parsed entries are read from index 1 up to the count ParseString
                         ' returns.
-                        For edexstCounter3 = 1 To edexstRangeCount
-                            edexstDisplayList = edexstDisplayList & h.ce.eA4Xld6gd(14744) & edexstCounter3 & h.ce.eA4Xld6gd(14770) & edexstRange(edexstCounter3)
+                        For rangeCounter = 1 To rangeCount
+                            displayList = displayList & h.ce.eA4Xld6gd(14744) & rangeCounter & h.ce.eA4Xld6gd(14770) & ranges(rangeCounter)
                             ' An entry containing the range separator adds every page from its
                             ' first limit to its second, inclusive. Limits 3 and 5 add pages 3, 4
                             ' and 5.
-                            If InStr(edexstRange(edexstCounter3), h.ce.eA4Xld6gd(14778)) Then
-                                Dim edexstLimits(0 To 0) As String
-                                Dim edexstLimitsCount As Integer = ParseString(edexstLimits, edexstRange(edexstCounter3), h.ce.eA4Xld6gd(14784))
-                                Dim edexstFrom As String = ""
+                            If InStr(ranges(rangeCounter), h.ce.eA4Xld6gd(14778)) Then
+                                Dim limits(0 To 0) As String
+                                ParseString(limits, ranges(rangeCounter), h.ce.eA4Xld6gd(14784))
                                 Try
-                                    For edexstCounterB = edexstLimits(1) To edexstLimits(2)
-                                        edexstPagesCount += 1
+                                    For page = limits(1) To limits(2)
+                                        pageCount += 1
                                         ' Growing by one element per page keeps the array length
-                                        ' equal to edexstPagesCount.
-                                        ReDim Preserve edexstPages(0 To edexstPagesCount - 1)
-                                        edexstPages(edexstPagesCount - 1) = edexstCounterB
+                                        ' equal to pageCount.
+                                        ReDim Preserve pages(0 To pageCount - 1)
+                                        pages(pageCount - 1) = page
                                     Next
                                 Catch ex As Exception
                                     ' A limit that is not a number, or a missing one, is told, and
@@ -154,84 +151,84 @@ Module StartupModule
                                     Message(ex.Message, MessageBoxButtons.OK)
                                     End
                                 End Try
-                            ElseIf edexstRange(edexstCounter3) <> "" Then
-                                edexstPagesCount += 1
-                                ReDim Preserve edexstPages(0 To edexstPagesCount - 1)
+                            ElseIf ranges(rangeCounter) <> "" Then
+                                pageCount += 1
+                                ReDim Preserve pages(0 To pageCount - 1)
                                 Try
-                                    edexstPages(edexstPagesCount - 1) = edexstRange(edexstCounter3)
+                                    pages(pageCount - 1) = ranges(rangeCounter)
                                 Catch ex As Exception
                                     Message(ex.Message, MessageBoxButtons.OK)
                                     End
                                 End Try
                             End If
                         Next
-                        Dim edexst As New ProcessWindow(Processes.Extract, edexstFile2, e(3), False, edexstPages, e(4))
-                        edexst.Show()
+                        Dim window As New ProcessWindow(Processes.Extract, extractFiles, e(3), False, pages, e(4))
+                        window.Show()
                     Else
-                        Dim edexst As New ExtractorDialog(Processes.Extract, edexstFile)
-                        edexst.Show()
+                        Dim window As New ExtractorDialog(Processes.Extract, files)
+                        window.Show()
                     End If
-                ElseIf edexstRouteParam = h.ce.eA4Xld6gd(14790) Then 'REARRANGE
-                    Dim edexst As New ReArrangerDialog(Processes.Arrange, edexstFile)
-                    edexst.Show()
-                ElseIf edexstRouteParam = h.ce.eA4Xld6gd(14810) Then 'CONVERT TO TIFF
-                    Dim edexst As New ProcessWindow(Processes.ConvertToTIFF, edexstFile, "", False)
-                    edexst.Show()
-                ElseIf edexstRouteParam = h.ce.eA4Xld6gd(14840) Then 'CONVERT TO TIFF B/W
-                    Dim edexst As New ProcessWindow(Processes.ConvertToTIFFbitonal, edexstFile, "", False)
-                    edexst.Show()
-                ElseIf edexstRouteParam = h.ce.eA4Xld6gd(14872) Then 'MERGE TO TIFF
-                    Dim edexst As New ProcessWindow(Processes.MergeToTIFF, edexstFile, "", False)
-                    edexst.Show()
-                ElseIf edexstRouteParam = h.ce.eA4Xld6gd(14898) Then 'MERGE TO TIFF B/W
-                    Dim edexst As New ProcessWindow(Processes.MergeToTIFFbitonal, edexstFile, "", False)
-                    edexst.Show()
-                ElseIf edexstRouteParam = h.ce.eA4Xld6gd(14926) Then 'CONVERT TO JPG
-                    Dim edexst As New ProcessWindow(Processes.ConvertToJPG, edexstFile, "", False)
-                    edexst.Show()
-                ElseIf edexstRouteParam = h.ce.eA4Xld6gd(14956) Then 'CONVERT TO GIF
-                    Dim edexst As New ProcessWindow(Processes.ConvertToGIF, edexstFile, "", False)
-                    edexst.Show()
-                ElseIf edexstRouteParam = h.ce.eA4Xld6gd(14986) Then 'CONVERT TO BMP
-                    Dim edexst As New ProcessWindow(Processes.ConvertToBMP, edexstFile, "", False)
-                    edexst.Show()
-                ElseIf edexstRouteParam = h.ce.eA4Xld6gd(15016) Then 'CONVERT TO PNG
-                    Dim edexst As New ProcessWindow(Processes.ConvertToPNG, edexstFile, "", False)
-                    edexst.Show()
-                ElseIf edexstRouteParam = h.ce.eA4Xld6gd(15046) Then 'SPLIT DIRECTORY
-                    ' edexstFile(0) is taken as a folder; only its top level is searched, not
+                ElseIf route = h.ce.eA4Xld6gd(14790) Then 'REARRANGE
+                    Dim window As New ReArrangerDialog(Processes.Arrange, files)
+                    window.Show()
+                ElseIf route = h.ce.eA4Xld6gd(14810) Then 'CONVERT TO TIFF
+                    Dim window As New ProcessWindow(Processes.ConvertToTIFF, files, "", False)
+                    window.Show()
+                ElseIf route = h.ce.eA4Xld6gd(14840) Then 'CONVERT TO TIFF B/W
+                    Dim window As New ProcessWindow(Processes.ConvertToTIFFbitonal, files, "", False)
+                    window.Show()
+                ElseIf route = h.ce.eA4Xld6gd(14872) Then 'MERGE TO TIFF
+                    Dim window As New ProcessWindow(Processes.MergeToTIFF, files, "", False)
+                    window.Show()
+                ElseIf route = h.ce.eA4Xld6gd(14898) Then 'MERGE TO TIFF B/W
+                    Dim window As New ProcessWindow(Processes.MergeToTIFFbitonal, files, "", False)
+                    window.Show()
+                ElseIf route = h.ce.eA4Xld6gd(14926) Then 'CONVERT TO JPG
+                    Dim window As New ProcessWindow(Processes.ConvertToJPG, files, "", False)
+                    window.Show()
+                ElseIf route = h.ce.eA4Xld6gd(14956) Then 'CONVERT TO GIF
+                    Dim window As New ProcessWindow(Processes.ConvertToGIF, files, "", False)
+                    window.Show()
+                ElseIf route = h.ce.eA4Xld6gd(14986) Then 'CONVERT TO BMP
+                    Dim window As New ProcessWindow(Processes.ConvertToBMP, files, "", False)
+                    window.Show()
+                ElseIf route = h.ce.eA4Xld6gd(15016) Then 'CONVERT TO PNG
+                    Dim window As New ProcessWindow(Processes.ConvertToPNG, files, "", False)
+                    window.Show()
+                ElseIf route = h.ce.eA4Xld6gd(15046) Then 'SPLIT DIRECTORY
+                    ' files(0) is taken as a folder; only its top level is searched, not
                     ' subfolders.
-                    Dim edexstDi As New DirectoryInfo(edexstFile(0))
+                    Dim edexstDi As New DirectoryInfo(files(0))
                     Dim edexstFiles() As FileInfo = edexstDi.GetFiles(h.ce.eA4Xld6gd(15066), SearchOption.TopDirectoryOnly)
                     If edexstFiles.Count <> 0 Then
-                        Dim edexstFList(0 To edexstFiles.Count - 1) As String
-                        Dim edexstFCounter As Integer
-                        For edexstFCounter = 0 To edexstFiles.Count - 1
-                            edexstFList(edexstFCounter) = edexstFiles(edexstFCounter).FullName
+                        Dim fileList(0 To edexstFiles.Count - 1) As String
+                        Dim fileCounter As Integer
+                        For fileCounter = 0 To edexstFiles.Count - 1
+                            fileList(fileCounter) = edexstFiles(fileCounter).FullName
                         Next
-                        Dim edexst As New SplitterDialog(Processes.Split, edexstFList)
-                        edexst.Show()
+                        Dim window As New SplitterDialog(Processes.Split, fileList)
+                        window.Show()
                     Else
                         End
                     End If
-                ElseIf edexstRouteParam = h.ce.eA4Xld6gd(15080) Then 'MERGE DIRECTORY
-                    Dim edexstDi As New DirectoryInfo(edexstFile(0))
+                ElseIf route = h.ce.eA4Xld6gd(15080) Then 'MERGE DIRECTORY
+                    Dim edexstDi As New DirectoryInfo(files(0))
                     Dim edexstFiles() As FileInfo = edexstDi.GetFiles(h.ce.eA4Xld6gd(15100), SearchOption.TopDirectoryOnly)
                     If edexstFiles.Count <> 0 Then
-                        Dim edexstFList(0 To edexstFiles.Count - 1) As String
-                        Dim edexstFCounter As Integer
-                        For edexstFCounter = 0 To edexstFiles.Count - 1
-                            edexstFList(edexstFCounter) = edexstFiles(edexstFCounter).FullName
+                        Dim fileList(0 To edexstFiles.Count - 1) As String
+                        Dim fileCounter As Integer
+                        For fileCounter = 0 To edexstFiles.Count - 1
+                            fileList(fileCounter) = edexstFiles(fileCounter).FullName
                         Next
                         ' Folder merges go to the dialog, like folder splits, not straight to
                         ' ProcessWindow.
-                        Dim edexst As New MergerDialog(Processes.Merge, edexstFList)
-                        edexst.Show()
+                        Dim window As New MergerDialog(Processes.Merge, fileList)
+                        window.Show()
                     Else
                         End
                     End If
-                ElseIf edexstRouteParam = h.ce.eA4Xld6gd(15114) Then 'CONVERT TO TIFF DIRECTORY
-                    Dim edexstDi As New DirectoryInfo(edexstFile(0))
+                ElseIf route = h.ce.eA4Xld6gd(15114) Then 'CONVERT TO TIFF DIRECTORY
+                    Dim edexstDi As New DirectoryInfo(files(0))
                     ' Six patterns are searched, and the results are joined in this order. The
                     ' final list is grouped by pattern, not sorted by name.
                     Dim edexstFiles_1 As FileInfo() = edexstDi.GetFiles(h.ce.eA4Xld6gd(15148), SearchOption.TopDirectoryOnly)
@@ -274,20 +271,20 @@ Module StartupModule
                     edexstFiles_6.CopyTo(edexstFiles, edexstFiles_1.Count + edexstFiles_2.Count + edexstFiles_3.Count + edexstFiles_4.Count + edexstFiles_5.Count)
                     ' An index of -1 means no file matched, and the process ends.
                     If edexstFilesCount >= 0 Then
-                        Dim edexstFList(0 To edexstFilesCount) As String
-                        Dim edexstFCounter As Integer
-                        For edexstFCounter = 0 To edexstFilesCount
-                            edexstFList(edexstFCounter) = edexstFiles(edexstFCounter).FullName
+                        Dim fileList(0 To edexstFilesCount) As String
+                        Dim fileCounter As Integer
+                        For fileCounter = 0 To edexstFilesCount
+                            fileList(fileCounter) = edexstFiles(fileCounter).FullName
                         Next
                         ' The output name is the folder path with the converted appendix appended
                         ' directly; no separator is added here.
-                        Dim edexst As New ProcessWindow(Processes.ConvertToTIFF, edexstFList, edexstFile(0) & My.Settings.AppendixConverted, True)
-                        edexst.Show()
+                        Dim window As New ProcessWindow(Processes.ConvertToTIFF, fileList, files(0) & My.Settings.AppendixConverted, True)
+                        window.Show()
                     Else
                         End
                     End If
-                ElseIf edexstRouteParam = h.ce.eA4Xld6gd(15232) Then 'MERGE TO TIFF DIRECTORY
-                    Dim edexstDi As New DirectoryInfo(edexstFile(0))
+                ElseIf route = h.ce.eA4Xld6gd(15232) Then 'MERGE TO TIFF DIRECTORY
+                    Dim edexstDi As New DirectoryInfo(files(0))
                     Dim edexstFiles_1 As FileInfo() = edexstDi.GetFiles(h.ce.eA4Xld6gd(15262), SearchOption.TopDirectoryOnly)
                     Dim edexstFiles_2 As FileInfo() = edexstDi.GetFiles(h.ce.eA4Xld6gd(15278), SearchOption.TopDirectoryOnly)
                     Dim edexstFiles_3 As FileInfo() = edexstDi.GetFiles(h.ce.eA4Xld6gd(15292), SearchOption.TopDirectoryOnly)
@@ -322,25 +319,25 @@ Module StartupModule
                     edexstFiles_5.CopyTo(edexstFiles, edexstFiles_1.Count + edexstFiles_2.Count + edexstFiles_3.Count + edexstFiles_4.Count)
                     edexstFiles_6.CopyTo(edexstFiles, edexstFiles_1.Count + edexstFiles_2.Count + edexstFiles_3.Count + edexstFiles_4.Count + edexstFiles_5.Count)
                     If edexstFilesCount >= 0 Then
-                        Dim edexstFList(0 To edexstFilesCount) As String
-                        Dim edexstFCounter As Integer
-                        For edexstFCounter = 0 To edexstFilesCount
-                            edexstFList(edexstFCounter) = edexstFiles(edexstFCounter).FullName
+                        Dim fileList(0 To edexstFilesCount) As String
+                        Dim fileCounter As Integer
+                        For fileCounter = 0 To edexstFilesCount
+                            fileList(fileCounter) = edexstFiles(fileCounter).FullName
                         Next
                         ' Same layout as the TIFF conversion above; only the process and the
                         ' appended merged appendix differ.
-                        Dim edexst As New ProcessWindow(Processes.MergeToTIFF, edexstFList, edexstFile(0) & My.Settings.AppendixMerged, True)
-                        edexst.Show()
+                        Dim window As New ProcessWindow(Processes.MergeToTIFF, fileList, files(0) & My.Settings.AppendixMerged, True)
+                        window.Show()
                     Else
                         End
                     End If
                 Else
-                    Dim edexst As New MainWindow
-                    edexst.Show()
+                    Dim window As New MainWindow
+                    window.Show()
                 End If
             Else
-                Dim edexst As New MainWindow
-                edexst.Show()
+                Dim window As New MainWindow
+                window.Show()
             End If
 
             PrepareUpdateCheck()
